@@ -1,0 +1,7 @@
+Partial Public Class formMain
+    Inherits Form
+
+#Region "Control declarations"
+#End Region
+
+End Class
