@@ -1,0 +1,122 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs each test on the one thread that owns the windows (My.Forms keeps its default instances
+''' per thread), in a new working folder, with the main window shown as the program shows it.
+''' Modal dialogs are answered in order by a timer that keeps ticking during their loops.
+''' </summary>
+Friend Module Ui
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly answers As New Queue(Of Action(Of Form))
+    Private lastAnswered As Form
+    Private unexpected As String
+
+    Sub New()
+        Dim t As New Thread(Sub()
+                                For Each a In work.GetConsumingEnumerable()
+                                    a()
+                                Next
+                            End Sub)
+        t.IsBackground = True
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+    End Sub
+
+    Public ReadOnly Property Main As formMain
+        Get
+            Return Global.Mods_setup_OIV_generator.My.MyProject.Forms.formMain
+        End Get
+    End Property
+
+    ''' <summary>Runs body with a new main window in a new working folder, after prepare.</summary>
+    Public Sub Run(body As Action(Of formMain), Optional prepare As Action = Nothing)
+        Dim failure As Exception = Nothing
+        Using done As New ManualResetEventSlim()
+            work.Add(Sub()
+                         Dim timer As New Windows.Forms.Timer With {.Interval = 50}
+                         Try
+                             Dim folder = Path.Combine(Path.GetTempPath(), "oivtest-" & Guid.NewGuid().ToString("N"))
+                             Directory.CreateDirectory(folder)
+                             Directory.SetCurrentDirectory(folder)
+                             answers.Clear()
+                             unexpected = Nothing
+                             AddHandler timer.Tick, AddressOf AnswerDialog
+                             timer.Start()
+                             If prepare IsNot Nothing Then prepare()
+                             Main.Show()
+                             Pump(Function() Main.Text.Contains("(v"))
+                             body(Main)
+                             Assert.True(answers.Count = 0, answers.Count & " expected dialog(s) never opened")
+                             Assert.True(unexpected Is Nothing, "unexpected dialog: " & unexpected)
+                         Catch ex As Exception
+                             failure = ex
+                         Finally
+                             timer.Dispose()
+                             For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                                 f.Close()
+                                 f.Dispose()
+                             Next
+                             Pump(ms:=500)
+                         End Try
+                         done.Set()
+                     End Sub)
+            done.Wait()
+        End Using
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Handles events until cond holds, or fails after ten seconds.</summary>
+    Public Sub Pump(Optional cond As Func(Of Boolean) = Nothing, Optional ms As Integer = 10000)
+        Dim until = Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            If cond IsNot Nothing AndAlso cond() Then Return
+            Thread.Sleep(10)
+        Loop While Now < until
+        Assert.True(cond Is Nothing, "condition not reached")
+    End Sub
+
+    ''' <summary>Queues answers for the next modal dialogs, one each, in order.</summary>
+    Public Sub Answer(ParamArray acts() As Action(Of Form))
+        For Each a In acts
+            answers.Enqueue(a)
+        Next
+    End Sub
+
+    Private Sub AnswerDialog(sender As Object, e As EventArgs)
+        If lastAnswered IsNot Nothing AndAlso lastAnswered.Visible Then Return
+        lastAnswered = Nothing
+        Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        If dialog Is Nothing Then Return
+        lastAnswered = dialog
+        If answers.Count > 0 Then
+            answers.Dequeue()(dialog)
+        Else
+            unexpected = dialog.Text
+            dialog.Close()
+        End If
+    End Sub
+
+    ''' <summary>Presses the button of a dialog whose caption is text.</summary>
+    Public Function Press(text As String) As Action(Of Form)
+        Return Sub(f) Find(Of Button)(f, Function(b) b.Text.Replace("&", "") = text).PerformClick()
+    End Function
+
+    ''' <summary>Types value into the dialog's first text box, then presses button.</summary>
+    Public Function Type(value As String, Optional button As String = "OK") As Action(Of Form)
+        Return Sub(f)
+                   Find(Of TextBox)(f, Function(t) True).Text = value
+                   Press(button)(f)
+               End Sub
+    End Function
+
+    Public Function Find(Of T As Control)(parent As Control, match As Func(Of T, Boolean)) As T
+        For Each c As Control In parent.Controls
+            Dim hit = TryCast(c, T)
+            If hit IsNot Nothing AndAlso match(hit) Then Return hit
+            hit = Find(c, match)
+            If hit IsNot Nothing Then Return hit
+        Next
+        Return Nothing
+    End Function
+End Module
