@@ -442,7 +442,7 @@ Partial Public Class formMain
                     MessageBox.Show("Done, but some errors occurred during the process: " & vbCrLf & vbCrLf & vMessage, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
                 ' "/select," opens Explorer with the new package highlighted.
-                System.Diagnostics.Process.Start("explorer.exe", "/select,""" & vOIVFileName)
+                System.Diagnostics.Process.Start("explorer.exe", "/select,""" & vOIVFileName & """")
             End If
         Catch ex As Exception
             ' Errors outside the per-file loop end up here and stop generation entirely.

@@ -274,7 +274,7 @@ Partial Public Class formMain
             End If
 
             ' The explorer switch "/select," opens the folder with the new file highlighted.
-            Process.Start("explorer.exe", "/select,""" & oivFilePath)
+            Process.Start("explorer.exe", "/select,""" & oivFilePath & """")
         Catch ex As Exception
             MessageBox.Show("Error generating package: " & vbNewLine & vbNewLine & ex.Message)
         End Try
@@ -299,8 +299,8 @@ Partial Public Class formMain
             winRarPath = winRarPath.Substring(1, winRarPath.Length - 7)
             winRarKey.Close()
 
-            ' The destination argument opens a quote that is never closed.
-            Dim arguments As String = " X  """ & filepath & """ *.* """ & destinationDirectory
+            ' Each path is quoted, so a name with spaces stays one argument.
+            Dim arguments As String = " X  """ & filepath & """ *.* """ & destinationDirectory & """"
 
             Dim startInfo As New ProcessStartInfo() With _
             {
@@ -308,7 +308,7 @@ Partial Public Class formMain
             .FileName = winRarPath,
             .Arguments = arguments,
             .WindowStyle = ProcessWindowStyle.Hidden,
-            .WorkingDirectory = destinationDirectory & "\"
+            .WorkingDirectory = Path.GetFullPath(destinationDirectory & "\")
             }
 
             Dim session As New Process() With _

@@ -43,6 +43,13 @@ Friend Module Ui
                              AddHandler timer.Tick, AddressOf AnswerDialog
                              timer.Start()
                              If prepare IsNot Nothing Then prepare()
+                             ' Mono raises Shown before the window manager has activated a window mapped
+                             ' by Show, unless it is a process's first: map it and wait for that first, as
+                             ' the program's own start gives it time to.
+                             Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
+                             Dim flags = Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic
+                             xplat.GetMethod("SetVisible", flags).Invoke(Nothing, {Main.Handle, True, True})
+                             Pump(Function() xplat.GetMethod("GetActive", flags).Invoke(Nothing, Nothing).Equals(Main.Handle))
                              Main.Show()
                              Pump(Function() Main.Text.Contains("(v"))
                              body(Main)
@@ -56,7 +63,7 @@ Friend Module Ui
                                  f.Close()
                                  f.Dispose()
                              Next
-                             Pump(ms:=500)
+                             Pump(ms:=200)
                          End Try
                          done.Set()
                      End Sub)
@@ -108,6 +115,36 @@ Friend Module Ui
                    Find(Of TextBox)(f, Function(t) True).Text = value
                    Press(button)(f)
                End Sub
+    End Function
+
+    ''' <summary>Picks a file in a file dialog: types its path as the file name, then opens.</summary>
+    Public Function Pick(path As String) As Action(Of Form)
+        Return Sub(f)
+                   Find(Of ComboBox)(f, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   Press("Open")(f)
+               End Sub
+    End Function
+
+    ''' <summary>Drops files and folders on target as the window manager hands them on.</summary>
+    Public Sub Drop(target As Control, ParamArray paths() As String)
+        Dim data As New DataObject(DataFormats.FileDrop, paths)
+        Dim onDragDrop = GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        onDragDrop.Invoke(target, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+    End Sub
+
+    ''' <summary>Runs xdotool on the X server of the window, as the keyboard of a user.</summary>
+    Public Sub Xdo(args As String)
+        Using p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False})
+            p.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>Writes a file and its folders under the working folder; returns its full path.</summary>
+    Public Function MakeFile(name As String, Optional text As String = "x") As String
+        Dim full = Path.Combine(Directory.GetCurrentDirectory(), name)
+        Directory.CreateDirectory(Path.GetDirectoryName(full))
+        File.WriteAllText(full, text)
+        Return full
     End Function
 
     Public Function Find(Of T As Control)(parent As Control, match As Func(Of T, Boolean)) As T
