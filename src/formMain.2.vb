@@ -31,9 +31,10 @@ Partial Public Class formMain
                 ' step throws stays in the list without one.
                 files.Add(oFile)
 
-                ' Lowercasing makes the extension and "\scripts\" checks case-insensitive. The
-                ' checks run in order and the first match wins.
-                s = s.ToLower()
+                ' Lowercasing makes the extension and "\scripts\" checks case-insensitive, and
+                ' "/" counts as "\", as in the paths Mono hands back. The checks run in order and
+                ' the first match wins.
+                s = s.ToLower().Replace("/", "\")
                 If s.EndsWith(".ycd") Then
                     oFile.destination = lorvetiaAnimsRPF
                 ElseIf s.EndsWith(".ydr") OrElse s.EndsWith(".yft") OrElse s.EndsWith(".ytd") Then
@@ -53,7 +54,7 @@ Partial Public Class formMain
                     ' The last segment of the source folder becomes the subfolder under Scripts.
                     ' Any folders between it and the file are appended. For example, source
                     ' "C:\dl\MyMod" and file "C:\dl\MyMod\data\x.xml" give "Scripts\MyMod\data".
-                    Dim sParts = oFile.sourceFolder.Split("\")
+                    Dim sParts = oFile.sourceFolder.Split("\"c, "/"c)
                     oFile.destination = "Scripts" & "\" & sParts(sParts.Count - 1)
 
                     Dim sFilePath = Path.GetDirectoryName(oFile.fileName)

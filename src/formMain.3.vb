@@ -409,7 +409,7 @@ Partial Public Class formMain
                     End If
                     If picBoxOIVIcon.Tag = 1 Then
                         addLog("Adding icon")
-                        picBoxOIVIcon.Image.Save(vAuxFolder & "\icon.png", ImageFormat.Png)
+                        picBoxOIVIcon.Image.Save(Path.GetFullPath(vAuxFolder & "\icon.png"), ImageFormat.Png)
                         copyToOIV(vAuxFolder & "\icon.png", vAuxFolder & "\icon.png")
                     End If
                 Catch

@@ -236,7 +236,7 @@ Partial Public Class formMain
                 ' and the package is built without an icon.
                 If (Me.picBoxOIVIcon.Tag = 1) Then
                     addLog("Adding icon")
-                    Me.picBoxOIVIcon.Image.Save(dir & "\icon.png", System.Drawing.Imaging.ImageFormat.Png)
+                    Me.picBoxOIVIcon.Image.Save(Path.GetFullPath(dir & "\icon.png"), System.Drawing.Imaging.ImageFormat.Png)
                 End If
             Catch ex As Exception
                 'this is a extra procedure, no need do an error out in errors

@@ -91,17 +91,18 @@ Friend Module Ui
     End Sub
 
     Private Sub AnswerDialog(sender As Object, e As EventArgs)
-        If lastAnswered IsNot Nothing AndAlso lastAnswered.Visible Then Return
-        lastAnswered = Nothing
         Dim dialog = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-        If dialog Is Nothing Then Return
+        If dialog Is Nothing OrElse dialog Is lastAnswered Then Return
+        ' A dialog that is shown again, such as the colour dialog, is answered again once it was hidden.
         lastAnswered = dialog
-        If answers.Count > 0 Then
+        AddHandler dialog.VisibleChanged, Sub() If lastAnswered Is dialog AndAlso Not dialog.Visible Then lastAnswered = Nothing
+        Try
+            If answers.Count = 0 Then Throw New InvalidOperationException(dialog.Text)
             answers.Dequeue()(dialog)
-        Else
-            unexpected = dialog.Text
+        Catch ex As Exception
+            unexpected = If(unexpected, ex.Message)
             dialog.Close()
-        End If
+        End Try
     End Sub
 
     ''' <summary>Presses the button of a dialog whose caption is text.</summary>
@@ -117,11 +118,21 @@ Friend Module Ui
                End Sub
     End Function
 
-    ''' <summary>Picks a file in a file dialog: types its path as the file name, then opens.</summary>
-    Public Function Pick(path As String) As Action(Of Form)
+    ''' <summary>Picks files in a file dialog: types their quoted paths as the name, then opens.</summary>
+    Public Function Pick(ParamArray paths() As String) As Action(Of Form)
         Return Sub(f)
-                   Find(Of ComboBox)(f, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   Find(Of ComboBox)(f, Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = If(paths.Length = 1, paths(0), String.Join(" ", paths.Select(Function(p) """" & p & """")))
                    Press("Open")(f)
+               End Sub
+    End Function
+
+    ''' <summary>Chooses the base colour c in a colour dialog, then presses OK.</summary>
+    Public Function Swatch(c As Color) As Action(Of Form)
+        Dim flags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Return Sub(f)
+                   Dim swatchControl = Find(Of Control)(f, Function(x) x.GetType().Name = "SmallColorControl" AndAlso x.GetType().GetProperty("InternalColor", flags).GetValue(x).ToArgb() = c.ToArgb())
+                   GetType(Control).GetMethod("OnClick", flags).Invoke(swatchControl, {EventArgs.Empty})
+                   Press("OK")(f)
                End Sub
     End Function
 
@@ -130,6 +141,11 @@ Friend Module Ui
         Dim data As New DataObject(DataFormats.FileDrop, paths)
         Dim onDragDrop = GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         onDragDrop.Invoke(target, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+    End Sub
+
+    ''' <summary>Clicks a control that has no PerformClick, such as a picture or a label.</summary>
+    Public Sub Click(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
     ''' <summary>Runs xdotool on the X server of the window, as the keyboard of a user.</summary>
