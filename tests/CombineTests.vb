@@ -1,4 +1,5 @@
 Imports System.IO.Compression
+Imports System.Xml.Linq
 
 Public Class CombineTests
 
@@ -24,6 +25,66 @@ Public Class CombineTests
                     Assert.Contains("<add source=""pkg one_OIV\content\one.txt"">Scripts\one.txt</add>", xml)
                     Assert.Contains("<add source=""pkg two_OIV\content\two.txt"">Scripts\two.txt</add>", xml)
                 End Using
+            End Sub)
+    End Sub
+
+    ''' <summary>Writes a package whose assembly.xml adds its one content file to Scripts.</summary>
+    Private Shared Function MakeOiv(name As String, content As String) As String
+        Dim full = Path.GetFullPath(name)
+        Directory.CreateDirectory(Path.GetDirectoryName(full))
+        Using zip = ZipFile.Open(full, ZipArchiveMode.Create)
+            Using w As New StreamWriter(zip.CreateEntry("assembly.xml").Open())
+                w.Write("<package version=""2.1"" target=""Five"">" & vbLf & "    <content>" & vbLf & "        <add source=""" & content & """>Scripts\" & content & "</add>" & vbLf & "    </content>" & vbLf & "</package>" & vbLf)
+            End Using
+            Using w As New StreamWriter(zip.CreateEntry("content/" & content).Open())
+                w.Write(content)
+            End Using
+        End Using
+        Return full
+    End Function
+
+    <Fact>
+    Public Sub PackagesAddedOnceRemovedAfterYesAndCombinedIntoOne()
+        Run(Sub(f)
+                Dim one = MakeOiv("one.oiv", "one.txt")
+                MakeOiv("zipped/three.oiv", "three.txt")
+                ZipFile.CreateFromDirectory("zipped", "packs.zip")
+                MakeOiv("folder/sub/two.oiv", "two.txt")
+                f.tabControl.SelectedTab = f.tabCombineOIV
+                Answer(Pick(one, Path.GetFullPath("packs.zip")))
+                f.btAddPackage.PerformClick()
+                Drop(f.listBoxPackagesToCombine, Path.GetFullPath("folder"), one)
+                Dim names = Function() f.listBoxPackagesToCombine.Items.Cast(Of Object).Select(Function(p) Path.GetFileName(p.fileName)).ToArray()
+                Assert.Equal({"one.oiv", "three.oiv", "two.oiv"}, names())
+                f.listBoxPackagesToCombine.ClearSelected()
+                f.listBoxPackagesToCombine.SetSelected(1, True)
+                Answer(Press("No"), Press("Yes"))
+                f.btRemovePackage.PerformClick()
+                Assert.Equal(3, names().Length)
+                f.btRemovePackage.PerformClick()
+                Assert.Equal({"one.oiv", "two.oiv"}, names())
+                f.editTitle.Text = "Combined"
+                Answer(Press("OK"))
+                f.btCombinePackages.PerformClick()
+                Using zip = ZipFile.OpenRead(Directory.GetFiles(".", "Combined.oiv", SearchOption.AllDirectories).Single())
+                    Dim entries = zip.Entries.Select(Function(e) e.FullName.Replace("\", "/")).ToList()
+                    Assert.Contains("content/one_OIV/content/one.txt", entries)
+                    Assert.Contains("content/two_OIV/content/two.txt", entries)
+                    Assert.DoesNotContain("content/three_OIV/content/three.txt", entries)
+                    Dim xml = XDocument.Parse(New StreamReader(zip.GetEntry("assembly.xml").Open()).ReadToEnd())
+                    Assert.Equal("Combined", xml.Root...<name>.Value)
+                    Assert.Equal({"one_OIV\content\one.txt", "two_OIV\content\two.txt"}, xml.Root...<add>.Select(Function(a) a.@source))
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CombineWithNoPackageOnlyWarns()
+        Run(Sub(f)
+                f.tabControl.SelectedTab = f.tabCombineOIV
+                Answer(Press("OK"))
+                f.btCombinePackages.PerformClick()
+                Assert.Empty(Directory.GetDirectories(".", "* - Results *"))
             End Sub)
     End Sub
 End Class
