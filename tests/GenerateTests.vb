@@ -20,6 +20,14 @@ Public Class GenerateTests
         Next
     End Sub
 
+    Private Shared Function MakePng() As String
+        Dim png = Path.GetFullPath("icon.png")
+        Using b As New Bitmap(8, 8)
+            b.Save(png, Imaging.ImageFormat.Png)
+        End Using
+        Return png
+    End Function
+
     <Fact>
     Public Sub GenerateWritesThePackageWithFilesAndCommandsAndShowsTheSteps()
         Run(Sub(f)
@@ -58,10 +66,7 @@ Public Class GenerateTests
     <Fact>
     Public Sub DetailsColoursIconAndExtraFilesReachThePackage()
         Run(Sub(f)
-                Dim png = Path.GetFullPath("icon.png")
-                Using b As New Bitmap(8, 8)
-                    b.Save(png, Imaging.ImageFormat.Png)
-                End Using
+                Dim png = MakePng()
                 For Each extra In {"ObjectSpawnUnlockNbuild.asi", "NAudio.dll", "DirectShowLib-2005.dll"}
                     MakeFile("extra files/" & extra)
                 Next
@@ -149,10 +154,7 @@ Public Class GenerateTests
     <Fact>
     Public Sub RemovedIconPutsThePlaceholderBackAndNoIconIsWritten()
         Run(Sub(f)
-                Dim png = Path.GetFullPath("icon.png")
-                Using b As New Bitmap(8, 8)
-                    b.Save(png, Imaging.ImageFormat.Png)
-                End Using
+                Dim png = MakePng()
                 f.tabControl.SelectedTab = f.tabOIVDetails
                 Answer(Pick(png))
                 Click(f.picBoxOIVIcon)
