@@ -5,7 +5,7 @@ export MONO_IOMAP=all
 if [ -z "${DISPLAY:-}" ]; then
     export DISPLAY=:99
     Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 &
-    sleep 2
+    for i in $(seq 100); do [ -e /tmp/.X11-unix/X99 ] && break; sleep 0.1; done
     openbox >/dev/null 2>&1 &
     sleep 1
 fi
