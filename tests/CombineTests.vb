@@ -1,6 +1,3 @@
-Imports System.IO.Compression
-Imports System.Xml.Linq
-
 Public Class CombineTests
 
     <Fact>
@@ -16,15 +13,11 @@ Public Class CombineTests
 
                 Answer(Press("OK"))
                 f.btCombinePackages.PerformClick()
-                Dim oiv = Directory.GetFiles(".", "*.oiv", SearchOption.AllDirectories).Single(Function(p) p.Contains(" - Results "))
-                Using zip = ZipFile.OpenRead(oiv)
-                    Dim entries = zip.Entries.Select(Function(e) e.FullName.Replace("\", "/")).ToList()
-                    Assert.Contains("content/pkg one_OIV/content/one.txt", entries)
-                    Assert.Contains("content/pkg two_OIV/content/two.txt", entries)
-                    Dim xml = New StreamReader(zip.GetEntry("assembly.xml").Open()).ReadToEnd()
-                    Assert.Contains("<add source=""pkg one_OIV\content\one.txt"">Scripts\one.txt</add>", xml)
-                    Assert.Contains("<add source=""pkg two_OIV\content\two.txt"">Scripts\two.txt</add>", xml)
-                End Using
+                Dim package = ResultPackage()
+                Assert.Contains("content/pkg one_OIV/content/one.txt", package.Entries)
+                Assert.Contains("content/pkg two_OIV/content/two.txt", package.Entries)
+                Assert.Contains("<add source=""pkg one_OIV\content\one.txt"">Scripts\one.txt</add>", package.Xml)
+                Assert.Contains("<add source=""pkg two_OIV\content\two.txt"">Scripts\two.txt</add>", package.Xml)
             End Sub)
     End Sub
 
@@ -66,15 +59,13 @@ Public Class CombineTests
                 f.editTitle.Text = "Combined"
                 Answer(Press("OK"))
                 f.btCombinePackages.PerformClick()
-                Using zip = ZipFile.OpenRead(Directory.GetFiles(".", "Combined.oiv", SearchOption.AllDirectories).Single())
-                    Dim entries = zip.Entries.Select(Function(e) e.FullName.Replace("\", "/")).ToList()
-                    Assert.Contains("content/one_OIV/content/one.txt", entries)
-                    Assert.Contains("content/two_OIV/content/two.txt", entries)
-                    Assert.DoesNotContain("content/three_OIV/content/three.txt", entries)
-                    Dim xml = XDocument.Parse(New StreamReader(zip.GetEntry("assembly.xml").Open()).ReadToEnd())
-                    Assert.Equal("Combined", xml.Root...<name>.Value)
-                    Assert.Equal({"one_OIV\content\one.txt", "two_OIV\content\two.txt"}, xml.Root...<add>.Select(Function(a) a.@source))
-                End Using
+                Dim package = ResultPackage()
+                Assert.Contains("content/one_OIV/content/one.txt", package.Entries)
+                Assert.Contains("content/two_OIV/content/two.txt", package.Entries)
+                Assert.DoesNotContain("content/three_OIV/content/three.txt", package.Entries)
+                Dim xml = XDocument.Parse(package.Xml)
+                Assert.Equal("Combined", xml.Root...<name>.Value)
+                Assert.Equal({"one_OIV\content\one.txt", "two_OIV\content\two.txt"}, xml.Root...<add>.Select(Function(a) a.@source))
             End Sub)
     End Sub
 

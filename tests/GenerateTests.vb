@@ -1,6 +1,3 @@
-Imports System.IO.Compression
-Imports System.Xml.Linq
-
 Public Class GenerateTests
 
     ''' <summary>Presses Generate OIV, answers the "Done!" box, returns the package's entries and assembly.xml.</summary>
@@ -8,10 +5,7 @@ Public Class GenerateTests
         f.tabControl.SelectedTab = f.tabOIVDetails
         Answer(Press("OK"))
         f.btGenerateOIV.PerformClick()
-        Dim oiv = Directory.GetFiles(".", "*.oiv", SearchOption.AllDirectories).Single(Function(p) p.Contains(" - Results "))
-        Using zip = ZipFile.OpenRead(oiv)
-            Return (zip.Entries.Select(Function(e) e.FullName.Replace("\", "/")).ToList(), New StreamReader(zip.GetEntry("assembly.xml").Open()).ReadToEnd())
-        End Using
+        Return ResultPackage()
     End Function
 
     Private Shared Sub SetDestinations(f As formMain, ParamArray destinations() As String)

@@ -48,8 +48,9 @@ Friend Module Ui
                              ' the program's own start gives it time to.
                              Dim xplat = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI")
                              Dim flags = Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic
+                             Dim getActive = xplat.GetMethod("GetActive", flags)
                              xplat.GetMethod("SetVisible", flags).Invoke(Nothing, {Main.Handle, True, True})
-                             Pump(Function() xplat.GetMethod("GetActive", flags).Invoke(Nothing, Nothing).Equals(Main.Handle))
+                             Pump(Function() getActive.Invoke(Nothing, Nothing).Equals(Main.Handle))
                              Main.Show()
                              Pump(Function() Main.Text.Contains("(v"))
                              body(Main)
@@ -71,6 +72,14 @@ Friend Module Ui
         End Using
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
+
+    ''' <summary>Reads the one package written in a results folder: its entries and its assembly.xml.</summary>
+    Public Function ResultPackage() As (Entries As List(Of String), Xml As String)
+        Dim oiv = Directory.GetFiles(".", "*.oiv", SearchOption.AllDirectories).Single(Function(p) p.Contains(" - Results "))
+        Using zip = ZipFile.OpenRead(oiv)
+            Return (zip.Entries.Select(Function(e) e.FullName.Replace("\", "/")).ToList(), New StreamReader(zip.GetEntry("assembly.xml").Open()).ReadToEnd())
+        End Using
+    End Function
 
     ''' <summary>Handles events until cond holds, or fails after ten seconds.</summary>
     Public Sub Pump(Optional cond As Func(Of Boolean) = Nothing, Optional ms As Integer = 10000)
