@@ -154,11 +154,15 @@ Partial Public Class formMain
     End Sub
 
     Private Sub restoreListBoxFilesDatasource()
+        ' files raises no change notice: Refresh brings the form's CurrencyManager for it, whose
+        ' Position the ListBox selects on rebinding, back within the list after a removal.
+        CType(BindingContext(files), CurrencyManager).Refresh()
         listBox_files.DataSource = files
         listBox_files.ValueMember = "id"
         listBox_files.DisplayMember = "fileName"
     End Sub
     Private Sub restoreListBoxcommandsDatasource()
+        CType(BindingContext(commands), CurrencyManager).Refresh()
         listBox_Commands.DataSource = commands
         listBox_Commands.ValueMember = "id"
         listBox_Commands.DisplayMember = "command"

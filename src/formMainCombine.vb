@@ -139,6 +139,7 @@ Partial Public Class formMain
     End Sub
 
     Private Sub restoreListBoxPackagesDatasource()
+        CType(BindingContext(packagesToCombine), CurrencyManager).Refresh()
         listBoxPackagesToCombine.DataSource = packagesToCombine
         listBoxPackagesToCombine.ValueMember = "id"
         ' Items show their file name, and id is the value.

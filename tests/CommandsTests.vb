@@ -70,14 +70,16 @@ Public Class CommandsTests
                     f.btAddCommand.PerformClick()
                 Next
                 f.listBox_Commands.ClearSelected()
-                f.listBox_Commands.SetSelected(0, True)
+                f.listBox_Commands.SetSelected(1, True)
                 f.listBox_Commands.SetSelected(2, True)
+                ' Mono's ClearSelected leaves item 0 selected, as its CurrencyManager's Position.
+                f.listBox_Commands.SetSelected(0, False)
                 Answer(Press("No"))
                 f.btRemoveCommand.PerformClick()
                 Assert.Equal(3, Commands(f).Length)
                 Answer(Press("Yes"))
                 f.btRemoveCommand.PerformClick()
-                Assert.Equal({"<delete>b</delete>"}, Commands(f))
+                Assert.Equal({"<delete>a</delete>"}, Commands(f))
             End Sub)
     End Sub
 End Class
