@@ -68,6 +68,7 @@ Public Class FilesTests
                 f.btRemoveFile.PerformClick()
                 Assert.Equal({"a.asi", "b.asi"}, Destinations(f).Keys)
                 f.listBox_files.SetSelected(1, True)
+                f.listBox_files.Focus()
                 Pump(Function() f.listBox_files.Focused AndAlso Form.ActiveForm Is f)
                 Answer(Press("Yes"))
                 Xdo("key Delete")
