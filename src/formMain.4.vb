@@ -75,6 +75,11 @@ Partial Public Class formMain
             Dim dir As String = curDir & "\temp unzip\New_OIV"
             Dim dirContent As String = dir & "\content"
 
+            ' Folders extracted by an earlier run are removed, so only this run's packages are zipped.
+            If (IO.Directory.Exists(dirContent) = True) Then
+                IO.Directory.Delete(dirContent, True)
+            End If
+
             Dim xmlContent As New List(Of String)
 
             For Each pkg As TPackageToCombine In Me.packagesToCombine
@@ -86,6 +91,13 @@ Partial Public Class formMain
 
                     'extracting packages
                     Dim extractedDir As String = dirContent & "\" & Path.GetFileNameWithoutExtension(pkg.fileName) & "_OIV"
+                    ' A package whose name an earlier package of this run has already taken gets a
+                    ' numbered folder of its own.
+                    Dim n As Integer = 1
+                    While (IO.Directory.Exists(extractedDir) = True)
+                        n += 1
+                        extractedDir = dirContent & "\" & Path.GetFileNameWithoutExtension(pkg.fileName) & "_" & CStr(n) & "_OIV"
+                    End While
                     If (IO.Directory.Exists(extractedDir) = False) Then
                         IO.Directory.CreateDirectory(extractedDir)
                     End If
@@ -112,45 +124,46 @@ Partial Public Class formMain
                     '---------------------------------------------------------
                     '--- reading original 'assembly.xml' file of the package
                     addLog("Reading XML")
-                    Dim srAsmbly As New IO.StreamReader(extractedDir & "\assembly.xml")
-                    Dim enterContent As Boolean = False
-                    Do Until srAsmbly.EndOfStream
-                        Dim l As String = srAsmbly.ReadLine().TrimEnd()
-                        If enterContent = False Then
-                            ' Only the lines between the <content> line and "</content>" are kept.
-                            ' The closing tags are added again at the end of the new assembly.xml.
-                            If l.Contains("<content>") Then
-                                enterContent = True
+                    Using srAsmbly As New IO.StreamReader(extractedDir & "\assembly.xml")
+                        Dim enterContent As Boolean = False
+                        Do Until srAsmbly.EndOfStream
+                            Dim l As String = srAsmbly.ReadLine().TrimEnd()
+                            If enterContent = False Then
+                                ' Only the lines between the <content> line and "</content>" are kept.
+                                ' The closing tags are added again at the end of the new assembly.xml.
+                                If l.Contains("<content>") Then
+                                    enterContent = True
+                                End If
+                                Continue Do
                             End If
-                            Continue Do
-                        End If
 
-                        ' This only matches when "</content>" stands alone on its line. Otherwise
-                        ' reading goes on to the end of the file.
-                        If l.Trim().ToLower() = "</content>" Then
-                            Exit Do
-                        End If
+                            ' This only matches when "</content>" stands alone on its line. Otherwise
+                            ' reading goes on to the end of the file.
+                            If l.Trim().ToLower() = "</content>" Then
+                                Exit Do
+                            End If
 
-                        '--- changing "<add source" path to extracted dir
-                        l = l.Replace("<add     source", "<add source")
-                        l = l.Replace("<add    source", "<add source")
-                        l = l.Replace("<add   source", "<add source")
-                        l = l.Replace("<add  source", "<add source")
-                        If (l.ToLower().Contains("<add source")) Then
-                            Dim lineParts As String() = l.Split(""""c)
-                            Dim fileName As String = (extractedDir & "\content").Replace(dirContent & "\", "")
-                            ' Example: for a package "Foo.oiv", extractedDir is "...\temp
-                            ' unzip\New_OIV\content\Foo_OIV", so fileName is "Foo_OIV\content" and
-                            ' source "data.rpf" becomes "Foo_OIV\content\data.rpf". This works
-                            ' only when the line holds at least two quote marks, otherwise the
-                            ' index throws and the whole package is counted as an error.
-                            l = lineParts(0) & """" & fileName & "\" & lineParts(1) & """" & lineParts(2)
-                        End If
+                            '--- changing "<add source" path to extracted dir
+                            l = l.Replace("<add     source", "<add source")
+                            l = l.Replace("<add    source", "<add source")
+                            l = l.Replace("<add   source", "<add source")
+                            l = l.Replace("<add  source", "<add source")
+                            If (l.ToLower().Contains("<add source")) Then
+                                Dim lineParts As String() = l.Split(""""c)
+                                Dim fileName As String = (extractedDir & "\content").Replace(dirContent & "\", "")
+                                ' Example: for a package "Foo.oiv", extractedDir is "...\temp
+                                ' unzip\New_OIV\content\Foo_OIV", so fileName is "Foo_OIV\content" and
+                                ' source "data.rpf" becomes "Foo_OIV\content\data.rpf". This works
+                                ' only when the line holds at least two quote marks, otherwise the
+                                ' index throws and the whole package is counted as an error.
+                                l = lineParts(0) & """" & fileName & "\" & lineParts(1) & """" & lineParts(2)
+                            End If
 
-                        xmlContent.Add(l)
-                    Loop
-                    srAsmbly.Close()
-                    srAsmbly.Dispose()
+                            xmlContent.Add(l)
+                        Loop
+                        srAsmbly.Close()
+                        srAsmbly.Dispose()
+                    End Using
                     ' The extracted folder is zipped into the final package, so the package's own
                     ' manifest is renamed. That leaves assembly.xml at the root as the only
                     ' manifest.

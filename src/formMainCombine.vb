@@ -4,7 +4,7 @@ Imports System.IO.Compression
 Partial Public Class formMain
 
     Private Sub btAddPackage_Click(sender As Object, e As EventArgs) Handles btAddPackage.Click
-        If OpenFileDialogCombinePackages.ShowDialog Then
+        If OpenFileDialogCombinePackages.ShowDialog = DialogResult.OK Then
             listBoxPackagesToCombine.DataSource = Nothing
             For Each vFile As String In OpenFileDialogCombinePackages.FileNames
                 addPackageToCombineList(vFile)
@@ -21,8 +21,8 @@ Partial Public Class formMain
 
     ''' <summary>
     ''' A folder is searched recursively. zip and rar files are extracted under "temp
-    ''' unzip\&lt;archive name&gt;" and the .oiv files found inside are added. A path already in the
-    ''' list is skipped.
+    ''' unzip\&lt;archive name&gt;_&lt;hash of its path&gt;" and the .oiv files found inside are added. A
+    ''' path already in the list is skipped.
     ''' </summary>
     Private Sub addPackageToCombineList(pFile As String)
         If Not formLog.Visible Then
@@ -66,7 +66,9 @@ Partial Public Class formMain
                 bCompactedFilesFound = True
 
 
-                Dim vFolderNew As String = vCurrentFolder & "\temp unzip\" & Path.GetFileNameWithoutExtension(vFileToCombine)
+                ' The hash of the archive's path keeps archives of the same name from different
+                ' folders apart, while the same archive added again reuses its folder.
+                Dim vFolderNew As String = vCurrentFolder & "\temp unzip\" & Path.GetFileNameWithoutExtension(vFileToCombine) & "_" & Hex(vFileToCombine.GetHashCode())
                 If Not Directory.Exists(vFolderNew) Then
                     Directory.CreateDirectory(vFolderNew)
                 End If
@@ -78,7 +80,12 @@ Partial Public Class formMain
                 Next
 
                 If vFileToCombine.ToLower.EndsWith(".zip") Then
-                    ZipFile.ExtractToDirectory(vFileToCombine, vFolderNew)
+                    ' As in UnRar, an archive that can't be extracted is only reported.
+                    Try
+                        ZipFile.ExtractToDirectory(vFileToCombine, vFolderNew)
+                    Catch ex As Exception
+                        addLog("Error extracting file: " & ex.Message)
+                    End Try
                 ElseIf vFileToCombine.ToLower.EndsWith(".rar") Then
                     UnRar(vFileToCombine, vFolderNew)
                 End If

@@ -49,6 +49,9 @@ Public Class CombineTests
                 Drop(f.listBoxPackagesToCombine, Path.GetFullPath("folder"), one)
                 Dim names = Function() f.listBoxPackagesToCombine.Items.Cast(Of Object).Select(Function(p) Path.GetFileName(p.fileName)).ToArray()
                 Assert.Equal({"one.oiv", "three.oiv", "two.oiv"}, names())
+                Answer(Press("OK"))
+                f.btCombinePackages.PerformClick()
+                Directory.Delete(Directory.GetDirectories(".", "* - Results *").Single(), True)
                 f.listBoxPackagesToCombine.ClearSelected()
                 f.listBoxPackagesToCombine.SetSelected(2, True)
                 Answer(Press("No"), Press("Yes"))
@@ -66,6 +69,33 @@ Public Class CombineTests
                 Dim xml = XDocument.Parse(package.Xml)
                 Assert.Equal("Combined", xml.Root...<name>.Value)
                 Assert.Equal({"one_OIV\content\one.txt", "three_OIV\content\three.txt"}, xml.Root...<add>.Select(Function(a) a.@source))
+                f.listBoxPackagesToCombine.ClearSelected()
+                f.listBoxPackagesToCombine.SetSelected(0, True)
+                Answer(Press("Yes"), Press("Cancel"))
+                f.btRemovePackage.PerformClick()
+                f.btAddPackage.PerformClick()
+                Assert.Equal({"three.oiv"}, names())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ArchivesAndPackagesOfTheSameNameAreEachCombined()
+        Run(Sub(f)
+                MakeOiv("a/pkg.oiv", "a.txt")
+                MakeOiv("b/pkg.oiv", "b.txt")
+                Directory.CreateDirectory("x")
+                Directory.CreateDirectory("y")
+                ZipFile.CreateFromDirectory("a", "x/packs.zip")
+                ZipFile.CreateFromDirectory("b", "y/packs.zip")
+                f.tabControl.SelectedTab = f.tabCombineOIV
+                Drop(f.listBoxPackagesToCombine, Path.GetFullPath("x/packs.zip"), Path.GetFullPath("y/packs.zip"))
+                Assert.Equal(2, f.listBoxPackagesToCombine.Items.Count)
+                Answer(Press("OK"))
+                f.btCombinePackages.PerformClick()
+                Dim package = ResultPackage()
+                Assert.Contains("content/pkg_OIV/content/a.txt", package.Entries)
+                Assert.Contains("content/pkg_2_OIV/content/b.txt", package.Entries)
+                Assert.Equal({"pkg_OIV\content\a.txt", "pkg_2_OIV\content\b.txt"}, XDocument.Parse(package.Xml).Root...<add>.Select(Function(a) a.@source))
             End Sub)
     End Sub
 
