@@ -121,6 +121,10 @@ Partial Public Class formMain
                         ' copyToOIV also records the destination in filesInOIV, which
                         ' findFileInOIV checks before adding helper files.
                         copyToOIV(vFile.fileName, vAuxContentFolder & "\" & vPathInsideOIV & vFileName)
+                        ' From here on both names only go into the script, where "&", "<" and the like
+                        ' must be written as XML entities.
+                        vFileName = Security.SecurityElement.Escape(vFileName)
+                        vPathInsideOIV = Security.SecurityElement.Escape(vPathInsideOIV)
 
 
                         ' An empty destination falls back to "#1 - ", the game-root branch below,
@@ -178,7 +182,7 @@ Partial Public Class formMain
 
                                     If vItem.StartsWith("\") AndAlso vItem.Length > 1 Then vItem = vItem.Substring(1, vItem.Length - 1)
 
-                                    If vFile.destination.EndsWith(".rpf") OrElse iNum <> rpfsInside.Count - 1 Then
+                                    If vFile.destination.ToLower.EndsWith(".rpf") OrElse iNum <> rpfsInside.Count - 1 Then
                                         vXMLData.Add(vSpaces & "<archive path=""" & vItem & ".rpf"" createIfNotExist=""True"" type=""RPF7"">")
                                         ' Done at most once per package: the two resource files
                                         ' are written to the content folder and added inside this

@@ -100,12 +100,14 @@ Public Class GenerateTests
     <Fact>
     Public Sub ArchiveDestinationsNestAndCloseWhenTheDestinationChanges()
         Run(Sub(f)
-                Drop(f, MakeFile("m/a.ytd"), MakeFile("m/b.ytd"), MakeFile("m/c.ydr"), MakeFile("m/d.txt"), MakeFile("m/e.ydr"))
+                Drop(f, MakeFile("m/a.ytd"), MakeFile("m/b.ytd"), MakeFile("m/c.ydr"), MakeFile("m/d.txt"), MakeFile("m/e.ydr"), MakeFile("m/f.ytd"))
                 SetDestinations(f, "x64c.rpf\anim\ingame\clip_melee@.rpf", "x64c.rpf\anim\ingame\clip_melee@.rpf",
-                                "x64c.rpf\levels\gta5\props\lev_des\v_minigame.rpf\sub folder", "mods\typed", "x64g.rpf\levels\gta5\generic\cutsobjects.rpf")
+                                "x64c.rpf\levels\gta5\props\lev_des\v_minigame.rpf\sub folder", "mods\typed", "x64g.rpf\levels\gta5\generic\cutsobjects.rpf",
+                                "X64C.RPF\anim\ingame\CLIP_MELEE@.RPF")
                 Dim content = XDocument.Parse(Generate(f).Xml).Root.Element("content")
                 Dim archives = content.Elements("archive").ToList()
-                Assert.Equal({"x64c.rpf", "x64c.rpf", "x64g.rpf"}, archives.Select(Function(a) a.@path))
+                Assert.Equal({"x64c.rpf", "x64c.rpf", "x64g.rpf", "x64c.rpf"}, archives.Select(Function(a) a.@path))
+                Assert.Equal("f.ytd", archives(3).<archive>.Single(Function(a) a.@path = "anim\ingame\clip_melee@.rpf").<add>.Single().Value)
                 Assert.Equal({"a.ytd", "b.ytd"}, archives(0).<archive>.Single(Function(a) a.@path = "anim\ingame\clip_melee@.rpf").<add>.Select(Function(a) a.Value))
                 Assert.Equal("sub folder\c.ydr", archives(1).<archive>.Single(Function(a) a.@path = "levels\gta5\props\lev_des\v_minigame.rpf").<add>.Single().Value)
                 Assert.Equal("mods\typed\d.txt", content.<add>.Single().Value)
