@@ -49,7 +49,7 @@ Partial Public Class formMain
                     ' The destination is the folder part from "scripts\" onward, taken from the
                     ' original-case name. For example, "C:\m\Scripts\sub\a.cs" gives
                     ' "Scripts\sub".
-                    oFile.destination = Path.GetDirectoryName(oFile.fileName.Substring(s.IndexOf("\scripts\") + 1, s.Length - s.IndexOf("\scripts\") - 1))
+                    oFile.destination = Path.GetDirectoryName(oFile.fileName.Substring(s.IndexOf("\scripts\") + 1))
                 ElseIf oFile.sourceFolder <> "" Then
                     ' The last segment of the source folder becomes the subfolder under Scripts.
                     ' Any folders between it and the file are appended. For example, source
@@ -59,8 +59,11 @@ Partial Public Class formMain
 
                     Dim sFilePath = Path.GetDirectoryName(oFile.fileName)
                     Dim sPathExtraPart As String = ""
-                    If sFilePath.IndexOf(sParts(sParts.Count - 1)) > 0 Then
-                        sPathExtraPart = sFilePath.Substring(sFilePath.IndexOf(sParts(sParts.Count - 1)) + sParts(sParts.Count - 1).Length, sFilePath.Length - sFilePath.IndexOf(sParts(sParts.Count - 1)) - sParts(sParts.Count - 1).Length)
+                    ' The segment is looked for where the source folder ends, not in a parent
+                    ' folder whose name holds it.
+                    Dim iSegment As Integer = sFilePath.LastIndexOf(sParts(sParts.Count - 1), Math.Min(oFile.sourceFolder.Length, sFilePath.Length) - 1)
+                    If iSegment > 0 Then
+                        sPathExtraPart = sFilePath.Substring(iSegment + sParts(sParts.Count - 1).Length, sFilePath.Length - iSegment - sParts(sParts.Count - 1).Length)
                     End If
                     If sPathExtraPart <> "" Then
                         oFile.destination = oFile.destination & sPathExtraPart
@@ -333,8 +336,7 @@ Partial Public Class formMain
                                     Else
                                         cline = cline.Replace("###end###", "")
                                     End If
-                                    Dim parts = cline.Split("|")
-                                    cComponent.Text = parts(parts.Count() - 1)
+                                    cComponent.Text = cline.Substring(("|" & cComponent.Name & "|").Length)
                                     If Not appendLine Then
                                         Exit For
                                     End If
