@@ -52,6 +52,7 @@ Partial Public Class formMain
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+#Region "Control declarations"
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents OpenFileDialogFolder As System.Windows.Forms.OpenFileDialog
     Friend WithEvents timerUpdateCommand As System.Windows.Forms.Timer
@@ -148,6 +149,7 @@ Partial Public Class formMain
     Friend WithEvents OpenFileDialogCombinePackages As System.Windows.Forms.OpenFileDialog
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents chkSimplifyPaths As System.Windows.Forms.CheckBox
+#End Region
 
     Public Sub New()
         InitializeComponent()

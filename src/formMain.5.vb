@@ -1,7 +1,0 @@
-Partial Public Class formMain
-    Inherits Form
-
-#Region "Control declarations"
-#End Region
-
-End Class
