@@ -20,7 +20,7 @@ Partial Public Class formMain
         ' With several items selected, this name is replaced by a count below.
         Dim pkgName As String = CType(Me.listBoxPackagesToCombine.SelectedItem, TPackageToCombine).fileName
         If (Me.listBoxPackagesToCombine.SelectedItems.Count > 1) Then
-            pkgName = CStr(Me.listBoxPackagesToCombine.SelectedItems.Count) & " items"
+            pkgName = Me.listBoxPackagesToCombine.SelectedItems.Count & " items"
         End If
 
         If (MessageBox.Show(Me, "Remove " & pkgName & " from the list?", Me.Text, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes) Then
@@ -68,7 +68,6 @@ Partial Public Class formMain
             '  Generating list of files in the ASSEBLY.XML file of each package of this OIVS package
             '******************************************************************************************
             '******************************************************************************************
-            Dim filesCreated As New List(Of String)
             Dim curDir As String = IO.Directory.GetCurrentDirectory()
             Dim filesTemp As New List(Of String)
 
@@ -96,7 +95,7 @@ Partial Public Class formMain
                     Dim n As Integer = 1
                     While (IO.Directory.Exists(extractedDir) = True)
                         n += 1
-                        extractedDir = dirContent & "\" & Path.GetFileNameWithoutExtension(pkg.fileName) & "_" & CStr(n) & "_OIV"
+                        extractedDir = dirContent & "\" & Path.GetFileNameWithoutExtension(pkg.fileName) & "_" & n & "_OIV"
                     End While
                     If (IO.Directory.Exists(extractedDir) = False) Then
                         IO.Directory.CreateDirectory(extractedDir)
@@ -161,8 +160,6 @@ Partial Public Class formMain
 
                             xmlContent.Add(l)
                         Loop
-                        srAsmbly.Close()
-                        srAsmbly.Dispose()
                     End Using
                     ' The extracted folder is zipped into the final package, so the package's own
                     ' manifest is renamed. That leaves assembly.xml at the root as the only
@@ -180,7 +177,7 @@ Partial Public Class formMain
             addLog("Creating final OIV file")
             ' Format: day-abbreviated month name-year hour.minute.second, with no zero padding.
             ' The month name depends on the current culture.
-            Dim dateTimeStr As String = CStr(Now.Day) & "-" & MonthName(Now.Month, True) & "-" & CStr(Now.Year) & " " & CStr(Now.Hour) & "." & CStr(Now.Minute) & "." & CStr(Now.Second)
+            Dim dateTimeStr As String = Now.Day & "-" & MonthName(Now.Month, True) & "-" & Now.Year & " " & Now.Hour & "." & Now.Minute & "." & Now.Second
             Dim resultsDir As String = IO.Directory.GetCurrentDirectory & "\" & removeInvalidFilenameChars(Me.editTitle.Text) & " - Results " & dateTimeStr
             If (IO.Directory.Exists(resultsDir) = False) Then
                 IO.Directory.CreateDirectory(resultsDir)
@@ -213,10 +210,10 @@ Partial Public Class formMain
             Dim c As Color = Me.btOIVTitleBackgColor.BackColor
             ' Example: R=255, G=128, B=0 gives "#FF8000", and replacing "#" gives "$FFFF8000",
             ' with alpha FF in front.
-            Dim colorStr As String = [String].Format("#{0:X2}{1:X2}{2:X2}", c.R, c.G, c.B).Replace("#", "$FF").ToUpper()
+            Dim colorStr As String = String.Format("#{0:X2}{1:X2}{2:X2}", c.R, c.G, c.B).Replace("#", "$FF").ToUpper()
             xml = xml.Replace("#colorHeader#", colorStr)
             c = Me.btOIVImageBackGColor.BackColor
-            colorStr = [String].Format("#{0:X2}{1:X2}{2:X2}", c.R, c.G, c.B).Replace("#", "$FF").ToUpper()
+            colorStr = String.Format("#{0:X2}{1:X2}{2:X2}", c.R, c.G, c.B).Replace("#", "$FF").ToUpper()
             xml = xml.Replace("#colorIconBackground#", colorStr)
             If (Me.chkBoxOIVBlackTextColor.Checked = True) Then
                 xml = xml.Replace("#useBlackTextColor#", "True")

@@ -238,11 +238,8 @@ Partial Public Class formMain
         End If
 
         ' The destination is applied to every selected file, not just one.
-        For Each f1 As TFile In listBox_files.SelectedItems
-            Dim file = TryCast(f1, TFile)
-            If file IsNot Nothing Then
-                file.destination = cbFilesDestinations.Text
-            End If
+        For Each file As TFile In listBox_files.SelectedItems
+            file.destination = cbFilesDestinations.Text
         Next
     End Sub
 

@@ -148,7 +148,6 @@ Partial Public Class formMain
                                     ' folder after the final ".rpf", it was never opened as an
                                     ' archive and is skipped.
                                     For iNum As Integer = 0 To rpfsInside.Count - 1
-                                        Dim vItem As String = rpfsInside(iNum)
                                         If Not bLastExceptionLastSubFolder OrElse iNum <> rpfsInside.Count - 1 Then
                                             If vSpaces.Length > 3 Then vSpaces = vSpaces.Substring(0, vSpaces.Length - 4)
                                             vXMLData.Add(vSpaces & "</archive>")
@@ -249,7 +248,6 @@ Partial Public Class formMain
 
                                 bLastExceptionContainsSubFilesOrFolders = False
                                 For iNum As Integer = 0 To rpfsInside.Count - 1
-                                    Dim vItem As String = rpfsInside(iNum)
                                     If Not bLastExceptionLastSubFolder OrElse iNum <> rpfsInside.Count - 1 Then
                                         If vSpaces.Length > 3 Then vSpaces = vSpaces.Substring(0, vSpaces.Length - 4)
                                         vXMLData.Add(vSpaces & "</archive>")
@@ -319,7 +317,6 @@ Partial Public Class formMain
 
                     bLastExceptionContainsSubFilesOrFolders = False
                     For iNum As Integer = 0 To rpfsInside.Count - 1
-                        Dim vItem As String = rpfsInside(iNum)
                         If Not bLastExceptionLastSubFolder OrElse iNum <> rpfsInside.Count - 1 Then
                             If vSpaces.Length > 3 Then vSpaces = vSpaces.Substring(0, vSpaces.Length - 4)
                             vXMLData.Add(vSpaces & "</archive>")
@@ -390,9 +387,7 @@ Partial Public Class formMain
 
                 addLog("Writing XML")
 
-                Dim sw As StreamWriter = Nothing
-
-                sw = New StreamWriter(vAuxAssemblyXMLFile, False)
+                Dim sw As New StreamWriter(vAuxAssemblyXMLFile, False)
 
                 For Each vLine In vXMLData
                     sw.WriteLine(vLine)

@@ -318,18 +318,16 @@ Partial Public Class formMain
     ''' <summary>
     ''' pFolderPath is a file path picked in OpenFileDialogFolder; the folder is its parent.
     ''' Example: "C:\mods\car\a.ytd" gives "C:\mods\car". Every file below it, subfolders included,
-    ''' is added with that folder as the destination argument.
+    ''' is added with that folder as its source folder.
     ''' </summary>
     Private Sub addFolder(ByVal pFolderPath As String, Optional ByVal pRestoreListDatasource As Boolean = True)
 
         Dim folderPath = IO.Path.GetDirectoryName(pFolderPath)
-        Dim destination = folderPath
-        Dim dirInfo As New IO.DirectoryInfo(folderPath)
 
         ' Pass False when the caller rebinds itself after adding several folders, to avoid a
         ' rebind and a selection change per folder.
         If pRestoreListDatasource Then listBox_files.DataSource = Nothing
-        Me.addFiles(IO.Directory.GetFiles(folderPath, "*", IO.SearchOption.AllDirectories), destination)
+        Me.addFiles(IO.Directory.GetFiles(folderPath, "*", IO.SearchOption.AllDirectories), folderPath)
 
         If pRestoreListDatasource Then restoreListBoxFilesDatasource()
         If pRestoreListDatasource Then
