@@ -149,13 +149,13 @@ Partial Public Class formMain
                             l = l.Replace("<add  source", "<add source")
                             If (l.ToLower().Contains("<add source")) Then
                                 Dim lineParts As String() = l.Split(""""c)
-                                Dim fileName As String = (extractedDir & "\content").Replace(dirContent & "\", "")
+                                Dim contentFolder As String = (extractedDir & "\content").Replace(dirContent & "\", "")
                                 ' Example: for a package "Foo.oiv", extractedDir is "...\temp
-                                ' unzip\New_OIV\content\Foo_OIV", so fileName is "Foo_OIV\content" and
+                                ' unzip\New_OIV\content\Foo_OIV", so contentFolder is "Foo_OIV\content" and
                                 ' source "data.rpf" becomes "Foo_OIV\content\data.rpf". This works
                                 ' only when the line holds at least two quote marks, otherwise the
                                 ' index throws and the whole package is counted as an error.
-                                l = lineParts(0) & """" & fileName & "\" & lineParts(1) & """" & lineParts(2)
+                                l = lineParts(0) & """" & contentFolder & "\" & lineParts(1) & """" & lineParts(2)
                             End If
 
                             xmlContent.Add(l)
@@ -226,12 +226,12 @@ Partial Public Class formMain
             xmlFile.Add("</content>")
             xmlFile.Add("</package>")
 
-            Dim STR As New StreamWriter(dir & "\assembly.xml", False)
+            Dim sw As New StreamWriter(dir & "\assembly.xml", False)
             For Each s As String In xmlFile
-                STR.WriteLine(s)
+                sw.WriteLine(s)
             Next
-            STR.Close()
-            STR.Dispose()
+            sw.Close()
+            sw.Dispose()
 
             Try
                 ' An icon from an earlier run may still be in the reused folder. It must go so
@@ -295,8 +295,8 @@ Partial Public Class formMain
 
         ' The work runs on the UI thread, so the log form is repainted at most every 500 ms to
         ' keep the overhead low.
-        If Now.Subtract(Me.timerLogUpdate).TotalMilliseconds > 500 Then
-            Me.timerLogUpdate = Now
+        If Now.Subtract(Me.lastLogUpdate).TotalMilliseconds > 500 Then
+            Me.lastLogUpdate = Now
             formLog.Update()
             Thread.Sleep(1)
         End If

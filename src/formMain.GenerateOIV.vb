@@ -91,9 +91,9 @@ Partial Public Class formMain
                 Dim vLastDestination As String = ""
 
                 Dim bFirstrpf As Boolean = True
-                Dim bLastExceptionContainsSubFilesOrFolders As Boolean = False
-                Dim bLastExceptionLastSubFolder As Boolean = False
-                Dim vLastExceptionLastSubFolder As String = ""
+                Dim bArchivesOpen As Boolean = False
+                Dim bLastPieceIsFolder As Boolean = False
+                Dim vFolderInLastArchive As String = ""
                 ' Holds the pieces of the current archive destination, so the same number of
                 ' archive tags can be closed later.
                 Dim rpfsInside() As String = Nothing
@@ -142,25 +142,25 @@ Partial Public Class formMain
                                 vLastDestination = vFile.destination
 
 
-                                If bLastExceptionContainsSubFilesOrFolders Then
+                                If bArchivesOpen Then
 
                                     ' Closes one archive per piece. When the last piece was a
                                     ' folder after the final ".rpf", it was never opened as an
                                     ' archive and is skipped.
                                     For iNum As Integer = 0 To rpfsInside.Count - 1
-                                        If Not bLastExceptionLastSubFolder OrElse iNum <> rpfsInside.Count - 1 Then
+                                        If Not bLastPieceIsFolder OrElse iNum <> rpfsInside.Count - 1 Then
                                             If vSpaces.Length > 3 Then vSpaces = vSpaces.Substring(0, vSpaces.Length - 4)
                                             vXMLData.Add(vSpaces & "</archive>")
                                         End If
                                     Next
-                                    bLastExceptionLastSubFolder = False
+                                    bLastPieceIsFolder = False
                                 Else
                                     vSpaces = "        "
                                 End If
 
                                 ' Marks an archive chain as open, so the non-archive branch or the
                                 ' end of the loop closes it.
-                                bLastExceptionContainsSubFilesOrFolders = True
+                                bArchivesOpen = True
 
                                 bFirstrpf = True
 
@@ -217,8 +217,8 @@ Partial Public Class formMain
                                         End If
                                         vSpaces &= "    "
                                     Else
-                                        bLastExceptionLastSubFolder = True
-                                        vLastExceptionLastSubFolder = vItem
+                                        bLastPieceIsFolder = True
+                                        vFolderInLastArchive = vItem
                                     End If
                                 Next
 
@@ -226,14 +226,14 @@ Partial Public Class formMain
 
                             ' When the destination ends in a folder rather than an archive, the
                             ' file is placed under that folder inside the innermost archive.
-                            If bLastExceptionLastSubFolder AndAlso vLastExceptionLastSubFolder <> "" Then
+                            If bLastPieceIsFolder AndAlso vFolderInLastArchive <> "" Then
 
-                                vXMLData.Add(vSpaces & "<add source=""" & vPathInsideOIV & vFileName & """>" & vLastExceptionLastSubFolder & "\" & vFileName & "</add>")
+                                vXMLData.Add(vSpaces & "<add source=""" & vPathInsideOIV & vFileName & """>" & vFolderInLastArchive & "\" & vFileName & "</add>")
                             Else
                                 vXMLData.Add(vSpaces & "<add source=""" & vPathInsideOIV & vFileName & """>" & vFileName & "</add>")
                             End If
 
-                            If bLastExceptionContainsSubFilesOrFolders Then Continue For
+                            If bArchivesOpen Then Continue For
 
                             bLastAreadyAddedSpacer = True
 
@@ -244,16 +244,16 @@ Partial Public Class formMain
                             vLastDestination = ""
                             ' Leaving an archive chain: every open archive is closed and a blank
                             ' line is requested before the next plain entry.
-                            If bLastExceptionContainsSubFilesOrFolders Then
+                            If bArchivesOpen Then
 
-                                bLastExceptionContainsSubFilesOrFolders = False
+                                bArchivesOpen = False
                                 For iNum As Integer = 0 To rpfsInside.Count - 1
-                                    If Not bLastExceptionLastSubFolder OrElse iNum <> rpfsInside.Count - 1 Then
+                                    If Not bLastPieceIsFolder OrElse iNum <> rpfsInside.Count - 1 Then
                                         If vSpaces.Length > 3 Then vSpaces = vSpaces.Substring(0, vSpaces.Length - 4)
                                         vXMLData.Add(vSpaces & "</archive>")
                                     End If
                                 Next
-                                bLastExceptionLastSubFolder = False
+                                bLastPieceIsFolder = False
                                 bLastAreadyAddedSpacer = True
 
 
@@ -313,16 +313,16 @@ Partial Public Class formMain
                 Next
 
                 ' Closes an archive chain still open after the last file.
-                If bLastExceptionContainsSubFilesOrFolders Then
+                If bArchivesOpen Then
 
-                    bLastExceptionContainsSubFilesOrFolders = False
+                    bArchivesOpen = False
                     For iNum As Integer = 0 To rpfsInside.Count - 1
-                        If Not bLastExceptionLastSubFolder OrElse iNum <> rpfsInside.Count - 1 Then
+                        If Not bLastPieceIsFolder OrElse iNum <> rpfsInside.Count - 1 Then
                             If vSpaces.Length > 3 Then vSpaces = vSpaces.Substring(0, vSpaces.Length - 4)
                             vXMLData.Add(vSpaces & "</archive>")
                         End If
                     Next
-                    bLastExceptionLastSubFolder = False
+                    bLastPieceIsFolder = False
                     bLastAreadyAddedSpacer = True
 
 

@@ -44,7 +44,7 @@ Partial Public Class formMain
     Dim filesInOIV As New List(Of String)
     Dim bClearUnzipFolder As Boolean = True
     Dim packagesToCombine As New List(Of TPackageToCombine)
-    Dim timerLogUpdate As DateTime
+    Dim lastLogUpdate As DateTime
     Dim bLoadIniStatePackage As Boolean = True
     Dim bLoadTempSavedOIVDetails As Boolean = False
     Dim bLoadTempSavedPackage As Boolean = False
@@ -188,9 +188,9 @@ Partial Public Class formMain
         End If
         ' Copy the selection first, because clearing DataSource empties the items, and
         ' SelectedItems would be empty by the time the removal loop runs.
-        Dim lists = New List(Of TFile)
+        Dim lToRemove = New List(Of TFile)
         For Each item As TFile In listBox_files.SelectedItems
-            lists.Add(item)
+            lToRemove.Add(item)
         Next
 
         ' The list box is bound to a plain List(Of TFile), which raises no change notifications.
@@ -198,7 +198,7 @@ Partial Public Class formMain
         ' contents.
         listBox_files.DataSource = Nothing
 
-        For Each item As TFile In lists
+        For Each item As TFile In lToRemove
             files.Remove(item)
         Next
 

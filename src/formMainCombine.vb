@@ -108,9 +108,9 @@ Partial Public Class formMain
             If vFileToCombine.ToLower.EndsWith(".oiv") Then
 
                 Dim bAlreadyInList As Boolean = False
-                For Each TempOIVFile As TPackageToCombine In packagesToCombine
+                For Each vListedPackage As TPackageToCombine In packagesToCombine
                     ' Exact, case-sensitive path comparison.
-                    If TempOIVFile.fileName = vFileToCombine Then
+                    If vListedPackage.fileName = vFileToCombine Then
                         addLog("File already in list: " & vFileToCombine)
                         bAlreadyInList = True
 
@@ -121,9 +121,9 @@ Partial Public Class formMain
                     If bCompactedFilesFound Then
                         addLog("Adding .OIV to list: " & Path.GetFileName(vFileToCombine))
                     End If
-                    Dim TempOIVFile2 As New TPackageToCombine
-                    TempOIVFile2.fileName = vFileToCombine
-                    packagesToCombine.Add(TempOIVFile2)
+                    Dim vNewPackage As New TPackageToCombine
+                    vNewPackage.fileName = vFileToCombine
+                    packagesToCombine.Add(vNewPackage)
                 End If
 
             End If
