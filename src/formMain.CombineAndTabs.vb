@@ -6,8 +6,6 @@ Imports Microsoft.Win32
 Partial Public Class formMain
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
 #Region "Tab combine packages"
 
     Private Sub btRemovePackage_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btRemovePackage.Click
