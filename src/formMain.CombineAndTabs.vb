@@ -89,20 +89,13 @@ Partial Public Class formMain
                     'extracting packages
                     Dim extractedDir As String = dirContent & "\" & Path.GetFileNameWithoutExtension(pkg.fileName) & "_OIV"
                     ' A package whose name an earlier package of this run has already taken gets a
-                    ' numbered folder of its own.
+                    ' numbered folder of its own, so every package extracts into a new, empty folder.
                     Dim n As Integer = 1
                     While (IO.Directory.Exists(extractedDir) = True)
                         n += 1
                         extractedDir = dirContent & "\" & Path.GetFileNameWithoutExtension(pkg.fileName) & "_" & n & "_OIV"
                     End While
-                    If (IO.Directory.Exists(extractedDir) = False) Then
-                        IO.Directory.CreateDirectory(extractedDir)
-                    End If
-
-                    'deletes old files if necessary
-                    For Each file As String In IO.Directory.GetFiles(extractedDir, "*.*", IO.SearchOption.AllDirectories)
-                        System.IO.File.Delete(file)
-                    Next
+                    IO.Directory.CreateDirectory(extractedDir)
 
                     addLog("Extracting OIV files")
                     IO.Compression.ZipFile.ExtractToDirectory(pkg.fileName, extractedDir)
